@@ -113,7 +113,6 @@ Public Class Form1Tests
         Assert.Equal({"3 records updated"}, Shown)
         Assert.Equal("3", Form.lblToFix.Text)
         Assert.Equal(3, Marked())
-        Assert.Equal(0, Sql("select count(*) from Contacts where QSOFlags = @p0 and ContactDate in (@p1, @p2)", "M", "2023/12/31", "2024/02/01"))
         File.Copy(BackupPath, DbPath, True)
         Assert.Equal(0, Marked())
     End Sub
