@@ -11,7 +11,6 @@ Public Class Form1
         Dim LogDBCmd As New SQLiteCommand
 
         LogDB.ConnectionString = Dbfile
-        LogDB.Open()
         LogDBCmd.Connection = LogDB
 
         LogDBCmd.CommandText = "Select count(*) from Contacts where ContactDate BETWEEN @Startkey AND @EndKey"
@@ -19,6 +18,7 @@ Public Class Form1
         LogDBCmd.Parameters.AddWithValue("@EndKey", EndKey)
 
         Try
+            LogDB.Open()
             Dim RecCount As Integer = LogDBCmd.ExecuteScalar()
             lblToFix.Text = RecCount.ToString
             lblToFix.Refresh
@@ -110,8 +110,8 @@ Public Class Form1
 
 
         'convert start and end dates to yyyy/mm/dd
-        Startkey = tmpSDate.ToString("yyyy/MM/dd")
-        EndKey = tmpEDate.ToString("yyyy/MM/dd")
+        Startkey = tmpSDate.ToString("yyyy/MM/dd", CultureInfo.InvariantCulture)
+        EndKey = tmpEDate.ToString("yyyy/MM/dd", CultureInfo.InvariantCulture)
 
         UpdateRecord(True)
 
@@ -154,8 +154,8 @@ Public Class Form1
 
 
         'convert start and end dates to yyyy/mm/dd
-        Startkey = tmpSDate.ToString("yyyy/MM/dd")
-        EndKey = tmpEDate.ToString("yyyy/MM/dd")
+        Startkey = tmpSDate.ToString("yyyy/MM/dd", CultureInfo.InvariantCulture)
+        EndKey = tmpEDate.ToString("yyyy/MM/dd", CultureInfo.InvariantCulture)
         CountEffectedRecs(True)
     End Sub
 End Class

@@ -1,4 +1,5 @@
 Imports System.Data.SQLite
+Imports System.Globalization
 Imports System.IO
 Imports System.Reflection
 Imports System.Windows.Forms
@@ -70,6 +71,17 @@ Public Class Form1Tests
         button.PerformClick()
     End Sub
 
+    ' Clicks as a user whose regional settings write dates as dd.MM.yyyy.
+    Private Sub ClickInGerman(button As Button, startDate As String, endDate As String)
+        Dim culture = CultureInfo.CurrentCulture
+        CultureInfo.CurrentCulture = New CultureInfo("de-DE")
+        Try
+            Click(button, startDate, endDate)
+        Finally
+            CultureInfo.CurrentCulture = culture
+        End Try
+    End Sub
+
     <Fact>
     Public Sub StartOpensForm1WithCountAndUpdateDisabled()
         Form.Close()
@@ -104,6 +116,8 @@ Public Class Form1Tests
         Assert.Equal("3", Form.lblToFix.Text)
         Assert.Equal(0, Marked())
         Assert.Empty(Shown)
+        ClickInGerman(Form.cmdCheck, "01.01.2024", "15.01.2024")
+        Assert.Equal("2", Form.lblToFix.Text)
     End Sub
 
     <Fact>
@@ -115,6 +129,8 @@ Public Class Form1Tests
         Assert.Equal(3, Marked())
         File.Copy(BackupPath, DbPath, True)
         Assert.Equal(0, Marked())
+        ClickInGerman(Form.btnUpdate, "01.01.2024", "15.01.2024")
+        Assert.Equal(2, Marked())
     End Sub
 
     <Fact>
