@@ -38,7 +38,6 @@ Public Class Form1
 
         Dim LogDB As New SQLiteConnection(Dbfile)
         Dim LogDBCmd As New SQLiteCommand
-        Dim file As String = txtDB.Text
         ' The backup sits beside the database with today's date appended, as ".BUyyyyMMdd"; a
         ' second run on the same day overwrites that day's backup.
         Dim BUfile As String = txtDB.Text & ".BU" & Date.Today.ToString("yyyyMMdd", CultureInfo.InvariantCulture)
@@ -47,7 +46,7 @@ Public Class Form1
         Try
             ' The update runs only after this copy succeeds; if the copy fails, the database is
             ' left untouched.
-            My.Computer.FileSystem.CopyFile(file, BUfile, True)
+            My.Computer.FileSystem.CopyFile(txtDB.Text, BUfile, True)
         Catch ex As Exception
             MsgBox("Error backing file up to " & BUfile & " - Aborting process")
             Exit Sub
